@@ -1,0 +1,36 @@
+Imports System.Linq
+Imports NPOI.HSSF.UserModel
+Imports 全能抽奖软件
+
+''' <summary>The jobs of the results report, each through Form5 as the program opens it.</summary>
+Public Class Form5Tests
+    Implements IDisposable
+    Private Report As Form5
+
+    Private Function Open(ByVal withRows As Boolean) As Form5
+        Seed(withRows)
+        Report = New Form5
+        Report.Show()
+        Return Report
+    End Function
+
+    Private Shared Function Column(ByVal grid As DataGridView, ByVal name As String) As String()
+        Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(name).Value.ToString()).ToArray()
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each window As Form In Application.OpenForms.Cast(Of Form).ToList()
+            window.Close()
+        Next
+    End Sub
+
+    <Fact>
+    Sub OpenListsPeriodsNewestFirstAndTheNewestPeriodsRows()
+        Dim f = Open(True)
+        Assert.Equal({"2026-02", "2026-01"}, f.ComboBox1.Items.Cast(Of Data.DataRowView).Select(Function(r) r("Q11").ToString()))
+        Assert.Equal({"3"}, Column(f.DataGridView1, "Q0DataGridViewTextBoxColumn"))
+        Assert.Equal({"正常"}, Column(f.DataGridView1, "Column1"))
+        Assert.Equal(3, f.DbDataSet.shuju.Rows.Count)
+    End Sub
+
+End Class
