@@ -33,4 +33,37 @@ Public Class Form5Tests
         Assert.Equal(3, f.DbDataSet.shuju.Rows.Count)
     End Sub
 
+    <Fact>
+    Sub ChoosingAPeriodListsOnlyItsRowsWithTheirState()
+        Dim f = Open(True)
+        f.ComboBox1.SelectedIndex = 1
+        Assert.Equal({"1", "2"}, Column(f.DataGridView1, "Q0DataGridViewTextBoxColumn"))
+        Assert.Equal({"弃奖", "正常"}, Column(f.DataGridView1, "Column1"))
+    End Sub
+
+    <Fact>
+    Sub ClearingDeletesEveryRowAndRestartsTheNumbering()
+        Dim f = Open(True)
+        Using answers As New Dialogs
+            f.B2.PerformClick()
+            Assert.Equal({"数据已清空"}, answers.Messages)
+        End Using
+        Assert.Equal(0L, Query("select count(*) from shuju"))
+        Assert.Equal(0, f.DbDataSet.shuju.Rows.Count)
+        Assert.Equal(0, f.DataGridView1.Rows.Count)
+        Query("insert into shuju (q11) values ('2026-03')")
+        Assert.Equal(1L, Query("select q0 from shuju"))
+    End Sub
+
+    <Fact>
+    Sub RemovingThePeriodMarksItsEntrantsInTheList()
+        Dim f = Open(True)
+        f.ComboBox1.SelectedIndex = 1
+        Using answers As New Dialogs
+            f.Button2.PerformClick()
+            Assert.Equal({"删除成功，抽奖名单中共删除2条数据"}, answers.Messages)
+        End Using
+        Assert.Equal("1,3", Query("select group_concat(q0) from mingdan where q5 = '2'"))
+        Assert.Equal(4L, Query("select count(*) from mingdan where q5 is null"))
+    End Sub
 End Class
