@@ -56,6 +56,26 @@ Public Class Form5Tests
     End Sub
 
     <Fact>
+    Sub ShowingThePeriodOpensForm8WithItsRows()
+        Dim f = Open(True)
+        f.ComboBox1.SelectedIndex = 1
+        f.Button1.PerformClick()
+        Dim results = Application.OpenForms.OfType(Of Form8).Single()
+        Assert.Equal({"一等奖", "二等奖"}, Column(results.DataGridView1, "Q2"))
+        Assert.Contains("2026-01 文字", results.Text)
+    End Sub
+
+    <Fact>
+    Sub ShowingWithNoPeriodSaysSo()
+        Dim f = Open(False)
+        Using answers As New Dialogs
+            f.Button1.PerformClick()
+            Assert.Equal({"没有选择奖期"}, answers.Messages)
+        End Using
+        Assert.Empty(Application.OpenForms.OfType(Of Form8))
+    End Sub
+
+    <Fact>
     Sub RemovingThePeriodMarksItsEntrantsInTheList()
         Dim f = Open(True)
         f.ComboBox1.SelectedIndex = 1
