@@ -56,6 +56,70 @@ Public Class Form5Tests
     End Sub
 
     <Fact>
+    Sub ExportHandsTheGridToExcel()
+        Dim f = Open(True)
+        Dim shown As New IO.StringWriter
+        Dim out = Console.Out
+        Console.SetOut(shown)
+        Try
+            f.B1.PerformClick()
+        Finally
+            Console.SetOut(out)
+        End Try
+        Assert.Equal({"序号	抽奖形式	奖期	奖项名	中奖号码	奖品	轮数	图片地址	抽奖时间	状态",
+                      "3	图片	2026-02	三等奖	7	杯子	1		2026-01-01	正常"}, shown.ToString().Split({vbLf, vbCrLf}, StringSplitOptions.RemoveEmptyEntries))
+    End Sub
+
+    <Fact>
+    Sub ExportOfAnEmptyGridSaysSoAndWritesNothing()
+        Dim f = Open(False)
+        Using answers As New Dialogs
+            f.B1.PerformClick()
+            Assert.Equal({"没有记录可以导出"}, answers.Messages)
+        End Using
+    End Sub
+
+    ''' <summary>Runs the export with Excel.dll moved away from part.exe, as on a PC without Excel.</summary>
+    Private Function ExportWithoutExcel(ByVal f As Form5, ParamArray files() As String) As String()
+        Dim excel As String = Application.StartupPath & "/Excel.dll"
+        IO.File.Move(excel, excel & ".away")
+        Try
+            Using answers As New Dialogs(files)
+                f.B1.PerformClick()
+                Return answers.Messages.ToArray()
+            End Using
+        Finally
+            IO.File.Move(excel & ".away", excel)
+        End Try
+    End Function
+
+    <Fact>
+    Sub ExportWithoutExcelWritesTheCsvChosen()
+        Dim csv As String = IO.Path.GetTempFileName() & ".csv"
+        Assert.Equal({"恭喜，成功导出！"}, ExportWithoutExcel(Open(True), csv))
+        Dim bytes = IO.File.ReadAllBytes(csv)
+        Assert.Equal(New Byte() {&HEF, &HBB, &HBF}, bytes.Take(3))
+        Assert.Equal("序号,抽奖形式,奖期,奖项名,中奖号码,奖品,轮数,图片地址,抽奖时间,状态," & vbNewLine &
+                     "3,图片,2026-02,三等奖,7,杯子,1,,2026-01-01,正常," & vbNewLine, Text.Encoding.UTF8.GetString(bytes, 3, bytes.Length - 3))
+    End Sub
+
+    <Fact>
+    Sub ExportFallsBackToDaoWhenTheCsvCannotBeWritten()
+        Dim folder As String = IO.Path.GetTempFileName()
+        Dim f = Open(True)
+        f.ComboBox1.SelectedIndex = 1
+        Assert.Equal({"成功导出【数据202601.xls】"}, ExportWithoutExcel(f, folder & "/none/a.csv", folder & ".xls"))
+        Using file As IO.Stream = IO.File.OpenRead(folder & ".xls")
+            Dim sheet = New HSSFWorkbook(file).GetSheet("WorkSheet1")
+            Assert.Equal({"序号", "抽奖形式", "奖期", "奖项名", "中奖号码", "奖品", "轮数", "图片地址", "抽奖时间", "状态"}, sheet.GetRow(0).Cells.Select(Function(c) c.StringCellValue))
+            Assert.Equal({"2", "文字", "2026-01", "二等奖", "9", "书", "1", "", "2026-01-01", "正常"}, sheet.GetRow(2).Cells.Select(Function(c) c.StringCellValue))
+            Assert.Null(sheet.GetRow(3))
+        End Using
+        Assert.Equal({"请检查路径中有非法字符[或]"}, ExportWithoutExcel(f, folder & "/none/a.csv", folder & "[1].xls"))
+        Assert.False(IO.File.Exists(folder & "[1].xls"))
+    End Sub
+
+    <Fact>
     Sub ShowingThePeriodOpensForm8WithItsRows()
         Dim f = Open(True)
         f.ComboBox1.SelectedIndex = 1
