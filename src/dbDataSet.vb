@@ -30,7 +30,7 @@ Namespace dbDataSetTableAdapters
         Public Function Fill(ByVal dataTable As DataTable) As Integer
             If ClearBeforeFill Then dataTable.Clear()
             Dim conn As OleDbConnection = New OleDbConnection
-            conn.ConnectionString = "Data Source=" & Application.StartupPath & "/shuju/db.mdb"
+            conn.ConnectionString = Form5.DB_CnStr()
             conn.Open()
             Fill = New OleDbDataAdapter(New OleDbCommand("Select * From shuju", conn)).Fill(dataTable)
             conn.Close()

@@ -76,7 +76,7 @@ Public Class Form5
         MsgBox("数据已清空")
     End Sub
 
-    Function DB_CnStr() As String
+    Shared Function DB_CnStr() As String
         Return "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "/shuju/db.mdb;Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
     End Function
 
