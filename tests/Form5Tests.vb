@@ -18,6 +18,14 @@ Public Class Form5Tests
         Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(name).Value.ToString()).ToArray()
     End Function
 
+    ''' <summary>Clicks the button, answering its dialogs with the files given, and returns the messages shown.</summary>
+    Private Shared Function Click(ByVal button As Button, ParamArray files() As String) As String()
+        Using answers As New Dialogs(files)
+            button.PerformClick()
+            Return answers.Messages.ToArray()
+        End Using
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each window As Form In Application.OpenForms.Cast(Of Form).ToList()
             window.Close()
@@ -44,10 +52,7 @@ Public Class Form5Tests
     <Fact>
     Sub ClearingDeletesEveryRowAndRestartsTheNumbering()
         Dim f = Open(True)
-        Using answers As New Dialogs
-            f.B2.PerformClick()
-            Assert.Equal({"数据已清空"}, answers.Messages)
-        End Using
+        Assert.Equal({"数据已清空"}, Click(f.B2))
         Assert.Equal(0L, Query("select count(*) from shuju"))
         Assert.Equal(0, f.DbDataSet.shuju.Rows.Count)
         Assert.Equal(0, f.DataGridView1.Rows.Count)
@@ -73,10 +78,7 @@ Public Class Form5Tests
     <Fact>
     Sub ExportOfAnEmptyGridSaysSoAndWritesNothing()
         Dim f = Open(False)
-        Using answers As New Dialogs
-            f.B1.PerformClick()
-            Assert.Equal({"没有记录可以导出"}, answers.Messages)
-        End Using
+        Assert.Equal({"没有记录可以导出"}, Click(f.B1))
     End Sub
 
     ''' <summary>Runs the export with Excel.dll moved away from part.exe, as on a PC without Excel.</summary>
@@ -84,10 +86,7 @@ Public Class Form5Tests
         Dim excel As String = Application.StartupPath & "/Excel.dll"
         IO.File.Move(excel, excel & ".away")
         Try
-            Using answers As New Dialogs(files)
-                f.B1.PerformClick()
-                Return answers.Messages.ToArray()
-            End Using
+            Return Click(f.B1, files)
         Finally
             IO.File.Move(excel & ".away", excel)
         End Try
@@ -132,10 +131,7 @@ Public Class Form5Tests
     <Fact>
     Sub ShowingWithNoPeriodSaysSo()
         Dim f = Open(False)
-        Using answers As New Dialogs
-            f.Button1.PerformClick()
-            Assert.Equal({"没有选择奖期"}, answers.Messages)
-        End Using
+        Assert.Equal({"没有选择奖期"}, Click(f.Button1))
         Assert.Empty(Application.OpenForms.OfType(Of Form8))
     End Sub
 
@@ -143,10 +139,7 @@ Public Class Form5Tests
     Sub RemovingThePeriodMarksItsEntrantsInTheList()
         Dim f = Open(True)
         f.ComboBox1.SelectedIndex = 1
-        Using answers As New Dialogs
-            f.Button2.PerformClick()
-            Assert.Equal({"删除成功，抽奖名单中共删除2条数据"}, answers.Messages)
-        End Using
+        Assert.Equal({"删除成功，抽奖名单中共删除2条数据"}, Click(f.Button2))
         Assert.Equal("1,3", Query("select group_concat(q0) from mingdan where q5 = '2'"))
         Assert.Equal(4L, Query("select count(*) from mingdan where q5 is null"))
     End Sub

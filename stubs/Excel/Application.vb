@@ -5,18 +5,12 @@ Imports System.Collections.Generic
 
 <System.Runtime.InteropServices.ProgId("Excel.Application")>
 Public Class Application
-    Private ReadOnly Books As New Workbooks
-
-    Public ReadOnly Property Workbooks As Workbooks
-        Get
-            Return Books
-        End Get
-    End Property
+    Public ReadOnly Property Workbooks As New Workbooks
 
     Public WriteOnly Property Visible As Boolean
         Set(ByVal value As Boolean)
             If Not value Then Return
-            For Each book As Workbook In Books.Items
+            For Each book As Workbook In Workbooks.Items
                 For Each row As SortedDictionary(Of Integer, Object) In book.Sheet.Rows.Values
                     System.Console.WriteLine(String.Join(vbTab, row.Values))
                 Next
