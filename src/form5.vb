@@ -233,21 +233,22 @@ Public Class Form5
 
     ''' <summary>
     ''' Each result row of the period marks its q9 entrant in mingdan with q5=2. sc counts result
-    ''' rows read, not rows changed. Any failure ends without a message, and entrants already marked
-    ''' stay marked.
+    ''' rows read, not rows changed. A failure is shown with the count marked so far, and entrants
+    ''' already marked stay marked.
     ''' </summary>
     Sub MingDanBenQiDel()
+        Dim conn As OleDbConnection = New OleDbConnection
+        Dim dataDR As OleDbDataReader = Nothing
+        Dim sc As Integer = 0
         Try
-            Dim conn As OleDbConnection = New OleDbConnection
             Dim da As New OleDbDataAdapter
             Dim ds As New DataSet
             Dim cmd As OleDbCommand
             conn.ConnectionString = DB_CnStr()
             conn.Open()
-            Dim sc As Integer = 0
             cmd = New OleDbCommand("Select * From shuju where q11=? order by Q11 desc", conn)
             cmd.Parameters.AddWithValue("?", Me.ComboBox1.Text)
-            Dim dataDR As OleDbDataReader = cmd.ExecuteReader
+            dataDR = cmd.ExecuteReader
             While dataDR.Read
                 EditSJ(dataDR.Item("q9"), 0)
                 sc += 1
@@ -257,13 +258,17 @@ Public Class Form5
             conn = Nothing
             MsgBox("删除成功，抽奖名单中共删除" & sc & "条数据")
         Catch ex As Exception
+            MsgBox(ex.Message & vbCrLf & "删除失败，抽奖名单中已删除" & sc & "条数据")
+        Finally
+            If dataDR IsNot Nothing Then dataDR.Close()
+            If conn IsNot Nothing Then conn.Close()
         End Try
     End Sub
 
 
     ''' <summary>
-    ''' sStr must convert with CInt. A non-numeric value throws. Each call opens its own connection
-    ''' while the caller's reader is still open.
+    ''' sStr must convert with CInt. A non-numeric value throws, after the connection is closed.
+    ''' Each call opens its own connection while the caller's reader is still open.
     ''' </summary>
     Sub EditSJ(ByVal sStr As String, ByVal sId As Integer)
 
@@ -272,13 +277,14 @@ Public Class Form5
         conn.Open()
         Dim cmd As OleDbCommand = New OleDbCommand
         Dim sqlstr As String
-
-        '将抽中的删除
-        sqlstr = "update mingdan set q5=2 where q0=" & CInt(sStr) & ""
-        cmd = New OleDbCommand(sqlstr, conn)
-        cmd.ExecuteNonQuery()
-
-        conn.Close()
+        Try
+            '将抽中的删除
+            sqlstr = "update mingdan set q5=2 where q0=" & CInt(sStr) & ""
+            cmd = New OleDbCommand(sqlstr, conn)
+            cmd.ExecuteNonQuery()
+        Finally
+            conn.Close()
+        End Try
         conn = Nothing
     End Sub
 

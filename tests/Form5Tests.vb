@@ -142,5 +142,8 @@ Public Class Form5Tests
         Assert.Equal({"删除成功，抽奖名单中共删除2条数据"}, Click(f.Button2))
         Assert.Equal("1,3", Query("select group_concat(q0) from mingdan where q5 = '2'"))
         Assert.Equal(4L, Query("select count(*) from mingdan where q5 is null"))
+        Query("update shuju set q9 = 'x' where q11 = '2026-02'")
+        f.ComboBox1.SelectedIndex = 0
+        Assert.EndsWith("删除失败，抽奖名单中已删除0条数据", Click(f.Button2).Single())
     End Sub
 End Class
