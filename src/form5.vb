@@ -172,8 +172,8 @@ Public Class Form5
                 Dim db As DAO.Database
                 Dim db_name As String
                 Dim table_name As String
-                Dim xstr As String
-                Dim xmdb As String
+                Dim file_name As String
+                Dim sheet_name As String
                 Try
                     Me.SaveFileDialog1.Filter = " txt files(*.txt)|*.txt|All files(*.*)|*.*"
                     Me.SaveFileDialog1.FilterIndex = 2
@@ -185,8 +185,8 @@ Public Class Form5
                         If Not Replace(Replace(SaveFileDialog1.FileName.ToString, "[", "Chr(91)"), "]", "Chr(93)") = SaveFileDialog1.FileName.ToString Then
                             MsgBox("请检查路径中有非法字符[或]")
                         Else
-                            xstr = SaveFileDialog1.FileName.ToString
-                            xmdb = "WorkSheet1"
+                            file_name = SaveFileDialog1.FileName.ToString
+                            sheet_name = "WorkSheet1"
                             db_name = Application.StartupPath & "/shuju/db.mdb" '数据源名称
                             table_name = "shuju" '表名
                             Dim dbe As DAO.DBEngine
@@ -195,10 +195,10 @@ Public Class Form5
                             db = ws.OpenDatabase(db_name, False, False, ";pwd=YOUR_DB_PASSWORD")
                             ' Any existing file is deleted first, so SELECT INTO writes a new
                             ' workbook.
-                            If Dir(xstr) <> "" Then Kill(xstr)
+                            If Dir(file_name) <> "" Then Kill(file_name)
                             ' Single quotes in the period are doubled so the text stays one SQL
                             ' literal.
-                            db.Execute("SELECT Q0 as 序号,Q6 as 抽奖形式,Q11 as 奖期,Q2 as 奖项名,Q4 as 中奖号码,Q10 as 奖品,Q7 as 轮数,Q5 as 图片地址,Q3 as 抽奖时间,(iif((q12='1'),'弃奖','正常')) as 状态 INTO [Excel 4.0;DATABASE=" & xstr & "].[" & xmdb & "] FROM [" & table_name & "]  where q11='" & Replace(Me.ComboBox1.Text, "'", "''") & "'", System.Reflection.Missing.Value)
+                            db.Execute("SELECT Q0 as 序号,Q6 as 抽奖形式,Q11 as 奖期,Q2 as 奖项名,Q4 as 中奖号码,Q10 as 奖品,Q7 as 轮数,Q5 as 图片地址,Q3 as 抽奖时间,(iif((q12='1'),'弃奖','正常')) as 状态 INTO [Excel 4.0;DATABASE=" & file_name & "].[" & sheet_name & "] FROM [" & table_name & "]  where q11='" & Replace(Me.ComboBox1.Text, "'", "''") & "'", System.Reflection.Missing.Value)
                             db.Close()
                             db = Nothing
                             MsgBox("成功导出【数据" & Replace(Replace(Replace(Replace(Replace(Me.ComboBox1.Text, "/", ""), "\", ""), ":", ""), "-", ""), " ", "") & ".xls】")
