@@ -17,7 +17,7 @@ Public Class Form5
 
     Sub QiShu()
         Dim conn As OleDbConnection = New OleDbConnection
-        Dim da As New OleDbDataAdapter
+        Dim da As OleDbDataAdapter
         Dim ds As New DataSet
         Dim cmd As OleDbCommand
         conn.ConnectionString = DB_CnStr()
@@ -39,7 +39,7 @@ Public Class Form5
     End Sub
     Sub LieBiao()
         Dim conn As OleDbConnection = New OleDbConnection
-        Dim da As New OleDbDataAdapter
+        Dim da As OleDbDataAdapter
         Dim ds As New DataSet
         Dim cmd As OleDbCommand
         conn.ConnectionString = DB_CnStr()
@@ -149,7 +149,7 @@ Public Class Form5
             Next
 
             ' With Encoding.UTF8 the writer puts a byte-order mark at the start of the file.
-            Dim stream As New System.IO.StreamWriter(SaveFileDialog1.FileName.ToString, False, System.Text.Encoding.UTF8)
+            Dim stream As New System.IO.StreamWriter(SaveFileDialog1.FileName, False, System.Text.Encoding.UTF8)
             stream.Write(str)
             stream.Close()
             stream.Dispose()
@@ -182,10 +182,10 @@ Public Class Form5
                     If Me.SaveFileDialog1.ShowDialog() = DialogResult.OK Then
                         ' The path goes inside a bracketed [Excel 4.0;DATABASE=...] name, where [
                         ' or ] would break the SQL.
-                        If Not Replace(Replace(SaveFileDialog1.FileName.ToString, "[", "Chr(91)"), "]", "Chr(93)") = SaveFileDialog1.FileName.ToString Then
+                        If Not Replace(Replace(SaveFileDialog1.FileName, "[", "Chr(91)"), "]", "Chr(93)") = SaveFileDialog1.FileName Then
                             MsgBox("请检查路径中有非法字符[或]")
                         Else
-                            file_name = SaveFileDialog1.FileName.ToString
+                            file_name = SaveFileDialog1.FileName
                             sheet_name = "WorkSheet1"
                             db_name = Application.StartupPath & "/shuju/db.mdb" '数据源名称
                             table_name = "shuju" '表名
@@ -241,8 +241,6 @@ Public Class Form5
         Dim dataDR As OleDbDataReader = Nothing
         Dim sc As Integer = 0
         Try
-            Dim da As New OleDbDataAdapter
-            Dim ds As New DataSet
             Dim cmd As OleDbCommand
             conn.ConnectionString = DB_CnStr()
             conn.Open()
@@ -275,11 +273,11 @@ Public Class Form5
         Dim conn As OleDbConnection = New OleDbConnection
         conn.ConnectionString = DB_CnStr()
         conn.Open()
-        Dim cmd As OleDbCommand = New OleDbCommand
+        Dim cmd As OleDbCommand
         Dim sqlstr As String
         Try
             '将抽中的删除
-            sqlstr = "update mingdan set q5=2 where q0=" & CInt(sStr) & ""
+            sqlstr = "update mingdan set q5=2 where q0=" & CInt(sStr)
             cmd = New OleDbCommand(sqlstr, conn)
             cmd.ExecuteNonQuery()
         Finally

@@ -97,9 +97,6 @@ Namespace Global.System.Data.OleDb
     Public Class OleDbDataAdapter
         Private ReadOnly Command As OleDbCommand
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(ByVal command As OleDbCommand)
             Me.Command = command
         End Sub
